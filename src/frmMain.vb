@@ -81,10 +81,10 @@ Public Class frmMain
 
             'Resize the Panel
             With nextForm
-                ' Only the width is compared. A map wider than the screen gets a full-screen
+                ' A map wider or taller than the screen gets a full-screen
                 ' panel, otherwise the panel is centered. Example: a 1000-wide map on a 1920
                 ' screen gets Left = 960 - 500 = 460.
-                If .pic_Map.Width > .Width Then
+                If .pic_Map.Width > .Width Or .pic_Map.Height > .Height Then
                     .pnl_Map.Left = 0
                     .pnl_Map.Top = 0
                     .pnl_Map.Width = Screen.PrimaryScreen.Bounds.Width
