@@ -160,7 +160,7 @@ Public Class frmMain
         'Check if file exists
         If My.Computer.FileSystem.FileExists(FileName) Then
 
-            Dim FStream As IO.FileStream
+            Dim FStream As IO.FileStream = Nothing
             Dim FReader As IO.BinaryReader
             Dim RecordPosition As Integer
 
@@ -209,6 +209,8 @@ Public Class frmMain
                 MsgBox("Requested file already loaded.")
             Catch ex As Exception
                 MsgBox(ex.Message)
+            Finally
+                If FStream IsNot Nothing Then FStream.Close()
             End Try
         End If
     End Sub
