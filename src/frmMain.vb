@@ -197,6 +197,8 @@ Public Class frmMain
                 FStream.Close()
 
                 'Load Data
+                ' Free the old image, unless the open map still shows it.
+                If pic_Preview.Image IsNot Nothing And mapSize = 0 Then pic_Preview.Image.Dispose()
                 pic_Preview.Image = New Bitmap(FileName)
                 pic_Preview.Size = pic_Preview.Image.Size
 
