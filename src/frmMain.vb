@@ -7,8 +7,8 @@ Public Class frmMain
     Private Const WM_NCLBUTTONDOWN As Integer = &HA1
     Private Const HTCAPTION As Integer = &H2
     
-    'Map Size
-    Public mapSize As Integer = 0
+    'Map shown (1) or hidden (0)
+    Public mapShown As Integer = 0
 
     ''' <summary>
     ''' Stays Nothing until the first file is loaded.
@@ -61,10 +61,10 @@ Public Class frmMain
 
 
     Private Sub pic_Preview_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pic_Preview.MouseDoubleClick
-        ' mapSize is set to 1 and not reset here, so the full-screen map opens only on the first
-        ' double-click.
-        If mapSize = 0 Then
-            mapSize = 1
+        ' mapShown is set to 1 here and back to 0 when the map closes, so a double-click opens the
+        ' full-screen map only while it is hidden.
+        If mapShown = 0 Then
+            mapShown = 1
 
             'Display the Map
             Dim nextForm As frmMap = My.Forms.frmMap
@@ -198,7 +198,7 @@ Public Class frmMain
 
                 'Load Data
                 ' Free the old image, unless the open map still shows it.
-                If pic_Preview.Image IsNot Nothing And mapSize = 0 Then pic_Preview.Image.Dispose()
+                If pic_Preview.Image IsNot Nothing And mapShown = 0 Then pic_Preview.Image.Dispose()
                 pic_Preview.Image = New Bitmap(FileName)
                 pic_Preview.Size = pic_Preview.Image.Size
 

@@ -2,8 +2,8 @@ Public Class frmMap
 
     Private Sub pic_Map_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pic_Map.MouseDoubleClick
 
-        ' Resets the main window's map size before hiding; Escape does the same.
-        frmMain.mapSize = 0
+        ' Tells the main window the map is hidden; Escape does the same.
+        frmMain.mapShown = 0
         Me.Hide()
 
     End Sub
@@ -60,7 +60,7 @@ Public Class frmMap
     Private Sub frmMap_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.Escape Then
-            frmMain.mapSize = 0
+            frmMain.mapShown = 0
             Me.Hide()
         End If
 

@@ -112,11 +112,11 @@ Public Class ViewerTests
         Assert.Equal(40, map.pic_Map.Width)
 
         map.Hide()
-        form.mapSize = 0
+        form.mapShown = 0
         Run(form, "pic_Preview_MouseDoubleClick", form.pic_Preview, Pointer(1, 1))
         Assert.Equal(New Rectangle(0, 0, bounds.Width, bounds.Height), map.pnl_Map.Bounds)
         map.Hide()
-        form.mapSize = 0
+        form.mapShown = 0
     End Sub
 
     <Fact>
@@ -134,7 +134,7 @@ Public Class ViewerTests
     Public Sub DoubleClickOrEscapeClosesTheMapSoItOpensAgain()
         Dim form = MainForm(), map = Forms.frmMap
         LoadPreview(40, 30, 5, 6, "first")
-        form.mapSize = 0
+        form.mapShown = 0
         Dim closers As Action() = {Sub() Run(map, "pic_Map_MouseDoubleClick", map.pic_Map, Pointer(1, 1)),
                                    Sub() Run(map, "frmMap_KeyDown", map, New KeyEventArgs(Keys.Escape))}
         For Each close In closers
@@ -143,7 +143,7 @@ Public Class ViewerTests
             Assert.True(map.Visible)
             close()
             Assert.False(map.Visible)
-            Assert.Equal(0, form.mapSize)
+            Assert.Equal(0, form.mapShown)
         Next
     End Sub
 
