@@ -106,7 +106,7 @@ Public Class frmMain
     Private Sub pic_Preview_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pic_Preview.MouseMove
 
         Try
-            Dim nearestDlt As Single = 9999
+            Dim nearestDistance As Single = 9999
             Dim nearestAircraft As New previewData
             Dim tt_Title As String = String.Empty
             Dim tt_Text As String = String.Empty
@@ -119,12 +119,12 @@ Public Class frmMain
                 For Each aircraft As previewData In aircraftData
                     ' e.Location is relative to pic_Preview, which is sized to the image, so these
                     ' are image pixels whatever the panel scroll.
-                    Dim aircraftDlt As Single = CSng(Math.Abs(Math.Sqrt((e.Location.X - aircraft.x) ^ 2 + (e.Location.Y - aircraft.y) ^ 2)))
+                    Dim aircraftDistance As Single = CSng(Math.Abs(Math.Sqrt((e.Location.X - aircraft.x) ^ 2 + (e.Location.Y - aircraft.y) ^ 2)))
 
-                    ' Only aircraft within 10 pixels qualify. nearestDlt keeps the exact
+                    ' Only aircraft within 10 pixels qualify. nearestDistance keeps the exact
                     ' distance, so after a hit at 3.4, a later one at 3.2 still wins.
-                    If aircraftDlt < nearestDlt And aircraftDlt < 10 Then
-                        nearestDlt = aircraftDlt
+                    If aircraftDistance < nearestDistance And aircraftDistance < 10 Then
+                        nearestDistance = aircraftDistance
                         nearestAircraft = aircraft
                         nearestAircraftExists = True
                     End If

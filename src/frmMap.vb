@@ -11,7 +11,7 @@ Public Class frmMap
     Private Sub pic_Map_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pic_Map.MouseMove
 
         Try
-            Dim accuracy As Single = 9999
+            Dim nearestDistance As Single = 9999
             Dim toolTipToUse As New previewData
             Dim aircraftTitle As String = String.Empty
             Dim aircraftToolTip As String = String.Empty
@@ -21,11 +21,11 @@ Public Class frmMap
             If frmMain.aircraftData.Count > 0 Then 'make sure we have at least one aircraft on the map
                 For Each aircraft In frmMain.aircraftData 'cycle through all the loaded aircraft data
                     Dim mouseDistanceFromAircraftInPixels As Single = Math.Abs(Math.Sqrt((Math.Pow(e.Location.X - aircraft.x, 2)) + (Math.Pow(e.Location.Y - aircraft.y, 2)))) 'calculate the mouse distance from the aircraft
-                    ' Only aircraft within 10 pixels count. accuracy keeps the best distance,
+                    ' Only aircraft within 10 pixels count. nearestDistance keeps the best distance,
                     ' so a later one at 3.2 replaces a hit at 3.4; equal distances keep the
                     ' earlier aircraft.
-                    If mouseDistanceFromAircraftInPixels < accuracy And mouseDistanceFromAircraftInPixels < 10 Then 'find the tool tip closest to the mouse
-                        accuracy = mouseDistanceFromAircraftInPixels
+                    If mouseDistanceFromAircraftInPixels < nearestDistance And mouseDistanceFromAircraftInPixels < 10 Then 'find the tool tip closest to the mouse
+                        nearestDistance = mouseDistanceFromAircraftInPixels
                         toolTipToUse = aircraft
                         foundMatch = True
                     End If
