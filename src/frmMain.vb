@@ -220,14 +220,8 @@ Public Class frmMain
     Private Sub btn_LoadPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_LoadPreview.Click
 
 
-        Dim initialPath As String = Application.StartupPath
-
-        If My.Computer.FileSystem.DirectoryExists(initialPath) = False Then
-            initialPath = Application.StartupPath
-        End If
-
         With utiFileDialog
-            .InitialDirectory = initialPath
+            .InitialDirectory = Application.StartupPath
             .Filter = "UT2 Traffic Preview Files|*.uti"
             .ShowDialog()
         End With
